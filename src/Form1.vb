@@ -30,6 +30,7 @@ Public Class Form1
         DownloadProgressChangedEventArgs)
         Dim received As Double = Double.Parse(e.BytesReceived.ToString())
         Dim total As Double = Double.Parse(e.TotalBytesToReceive.ToString())
+        If total <= 0 Then Return
         Dim percentage As Double = (received / total) * 100
         ProgressBar.Value = Integer.Parse(Math.Truncate(percentage).ToString())
     End Sub
