@@ -24,6 +24,7 @@ Public Class Form1
         End If
         AddHandler client.DownloadProgressChanged, AddressOf client_ProgressChanged
         AddHandler client.DownloadFileCompleted, AddressOf client_DownloadCompleted
+        Button1.Enabled = False
         client.DownloadFileAsync(New Uri("http://updates.example/update/Phileas_alt.accde"), appPath & "\Phileas_tmp.accde")
     End Sub
     Private Sub client_ProgressChanged(ByVal sender As Object, ByVal e As _
@@ -37,6 +38,7 @@ Public Class Form1
     Private Sub client_DownloadCompleted(ByVal sender As Object, _
      ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
         If e.Error IsNot Nothing OrElse e.Cancelled Then
+            Button1.Enabled = True
             MessageBox.Show("Der Download ist fehlgeschlagen, bitte versuchen Sie es erneut.")
             Return
         End If
