@@ -29,11 +29,11 @@ Public Class Form1
     End Sub
     Private Sub client_ProgressChanged(ByVal sender As Object, ByVal e As _
         DownloadProgressChangedEventArgs)
-        Dim received As Double = Double.Parse(e.BytesReceived.ToString())
-        Dim total As Double = Double.Parse(e.TotalBytesToReceive.ToString())
+        Dim received As Double = e.BytesReceived
+        Dim total As Double = e.TotalBytesToReceive
         If total <= 0 Then Return
         Dim percentage As Double = (received / total) * 100
-        ProgressBar.Value = Integer.Parse(Math.Truncate(percentage).ToString())
+        ProgressBar.Value = CInt(Math.Truncate(percentage))
     End Sub
     Private Sub client_DownloadCompleted(ByVal sender As Object, _
      ByVal e As System.ComponentModel.AsyncCompletedEventArgs)
