@@ -8,7 +8,7 @@ Public Class Form1
         Dim args As Collections.ObjectModel.ReadOnlyCollection(Of String) = My.Application.CommandLineArgs
         Dim appPath As String
         Dim client As New WebClient()
-        If My.Application.CommandLineArgs.Count > 0 Then
+        If args.Count > 0 Then
             appPath = args.Item(0)
         Else
             appPath = "C:\Phileas"
@@ -25,7 +25,7 @@ Public Class Form1
         AddHandler client.DownloadProgressChanged, AddressOf client_ProgressChanged
         AddHandler client.DownloadFileCompleted, AddressOf client_DownloadCompleted
         Button1.Enabled = False
-        client.DownloadFileAsync(New Uri("http://updates.example/update/Phileas_alt.accde"), appPath & "\Phileas_tmp.accde")
+        client.DownloadFileAsync(New Uri("http://updates.example/update/Phileas_alt.accde"), file_tmp)
     End Sub
     Private Sub client_ProgressChanged(ByVal sender As Object, ByVal e As _
         DownloadProgressChangedEventArgs)
